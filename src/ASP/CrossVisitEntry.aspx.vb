@@ -12,6 +12,7 @@ Namespace ASP
     <System.Runtime.CompilerServices.CompilerGlobalScope()>
     Public Class ns_crossvisitentry_aspx
         Inherits Global.NS_CrossVisitEntry
+        Implements System.Web.SessionState.IRequiresSessionState
 
         ''' <summary>
         ''' Shared by every request in the app domain. The first instance constructed fills these,

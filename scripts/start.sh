@@ -1,0 +1,41 @@
+#!/usr/bin/env bash
+# Installs what is missing, sets up the database, builds, and serves the site on http://127.0.0.1:8080.
+set -euo pipefail
+cd "$(dirname "$0")/.."
+root=$(pwd)
+
+need=""
+for p in mono-devel mono-fastcgi-server4 nginx-light postgresql curl; do
+    dpkg -s "$p" >/dev/null 2>&1 || need="$need $p"
+done
+if [ -n "$need" ]; then
+    apt-get update -qq
+    DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $need >/dev/null
+fi
+
+# The database: role and database cas, with the schema and seed of db/ when it is new.
+cluster=$(pg_lsclusters -h | head -n 1 | awk '{print $1, $2}')
+pg_ctlcluster $cluster start 2>/dev/null || true
+psql_postgres() { su postgres -c "psql -qtAc \"$1\""; }
+[ "$(psql_postgres "SELECT 1 FROM pg_roles WHERE rolname = 'cas'")" = 1 ] || psql_postgres "CREATE ROLE cas LOGIN PASSWORD 'cas'"
+if [ "$(psql_postgres "SELECT 1 FROM pg_database WHERE datname = 'cas'")" != 1 ]; then
+    psql_postgres "CREATE DATABASE cas OWNER cas"
+    PGPASSWORD=cas psql -q -h 127.0.0.1 -U cas -d cas -v ON_ERROR_STOP=1 -f db/schema.sql -f db/seed.sql
+fi
+
+dotnet build -nologo -v q src/App.vbproj
+dotnet build -nologo -v q stubs/SignIn.vbproj
+
+# fastcgi-mono-server4 reads web.config only at start, so it is started anew each time.
+[ -f /tmp/cas-fastcgi.pid ] && kill "$(cat /tmp/cas-fastcgi.pid)" 2>/dev/null && sleep 1
+setsid nohup fastcgi-mono-server4 /applications=/:"$root/src" /socket=tcp:127.0.0.1:9000 >/tmp/cas-fastcgi.log 2>&1 &
+echo $! >/tmp/cas-fastcgi.pid
+[ -f /tmp/cas-nginx.pid ] && nginx -p "$root/" -c scripts/nginx.conf -s stop 2>/dev/null && sleep 1
+nginx -p "$root/" -c scripts/nginx.conf
+
+page="http://127.0.0.1:8080/NS/CrossVisitEntry.aspx?Pt_No=P1001&IpNo=IP2026001&AdmitDate=10/12/2026&DoCode=D001"
+for i in $(seq 60); do
+    curl -s -o /dev/null -w '%{http_code}' "$page" | grep -q 302 && break
+    sleep 2
+done
+echo "Sign in at the stand-in, then the page: $page"
