@@ -1,11 +1,11 @@
 #!/usr/bin/env bash
-# Installs what is missing, sets up the database, builds, and serves the site on http://127.0.0.1:8080.
+# Installs what is missing (chromium for the browser test among it), sets up the database, builds, and serves the site on http://127.0.0.1:8080.
 set -euo pipefail
 cd "$(dirname "$0")/.."
 root=$(pwd)
 
 need=""
-for p in mono-devel mono-fastcgi-server4 nginx-light postgresql curl; do
+for p in mono-devel mono-fastcgi-server4 nginx-light postgresql curl chromium chromium-driver; do
     dpkg -s "$p" >/dev/null 2>&1 || need="$need $p"
 done
 if [ -n "$need" ]; then
@@ -22,6 +22,15 @@ if [ "$(psql_postgres "SELECT 1 FROM pg_database WHERE datname = 'cas'")" != 1 ]
     psql_postgres "CREATE DATABASE cas OWNER cas"
     PGPASSWORD=cas psql -q -h 127.0.0.1 -U cas -d cas -v ON_ERROR_STOP=1 -f db/schema.sql -f db/seed.sql
 fi
+
+# jQuery and jQuery UI from npm, where the page loads them, with the theme where the page links it.
+npm install --no-audit --no-fund --silent
+mkdir -p src/js src/jqueryui/css/cupertino
+cp node_modules/jquery/dist/jquery.min.js src/js/
+# The package's jquery-ui.js opens with a CommonJS require of jquery; the browser has jQuery as a global.
+sed 1d node_modules/jquery-ui/jquery-ui.js >src/js/jquery-ui.js
+cp -r node_modules/jquery-ui/themes/cupertino/images src/jqueryui/css/cupertino/
+cp node_modules/jquery-ui/themes/cupertino/jquery-ui.css src/jqueryui/css/cupertino/jquery-ui-1.10.0.custom.css
 
 dotnet build -nologo -v q src/App.vbproj
 dotnet build -nologo -v q stubs/SignIn.vbproj

@@ -155,6 +155,16 @@ Public Class CrossVisitEntryTests
         Assert.Matches("^\d\d/\d\d/\d{4} \d\d:\d\d:\d\d \| Method : LoadPatientInfo , Exception: ", sLine)
     End Sub
 
+    <Fact>
+    Public Sub The_doctor_search_offers_the_doctors_whose_name_holds_the_text()
+        Dim oClient As New PageClient
+
+        oClient.Send(HttpMethod.Get, "/NS/DoctorSearch.ashx?term=KUM")
+        Assert.Equal("[{""label"":""Dr. Suresh Kumar"",""value"":""Dr. Suresh Kumar"",""code"":""D003""}]", oClient.Html)
+        oClient.Send(HttpMethod.Get, "/NS/DoctorSearch.ashx?term=Nobody")
+        Assert.Equal("[]", oClient.Html)
+    End Sub
+
     ''' <summary>src/, found upward from the test assembly.</summary>
     Friend Shared Function SiteRoot() As String
         Dim sDir = AppDomain.CurrentDomain.BaseDirectory
