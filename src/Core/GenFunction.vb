@@ -32,7 +32,8 @@ Namespace Cylaza.Sysatro.CAS.Core
             If sFolder.StartsWith("~") Then sFolder = HostingEnvironment.MapPath(sFolder)
             Directory.CreateDirectory(sFolder)
             File.AppendAllText(Path.Combine(sFolder, "ErrorLog.txt"),
-                               String.Join(" | ", Now.ToString("dd/MM/yyyy HH:mm:ss"), sMessage, sPage, sUser, oException) & Environment.NewLine)
+                               String.Join(" | ", Now.ToString("dd/MM/yyyy HH:mm:ss"), sMessage, sPage, sUser,
+                                           oException.ToString().Replace(Environment.NewLine, " ")) & Environment.NewLine)
         End Sub
 
         Public Function GetDateString(oValue As Object, sFormat As String) As String
