@@ -59,8 +59,8 @@ Public Class PageClient
     End Function
 
     ''' <summary>Clicks a submit or image button, as the browser posts it.</summary>
-    Public Function Click(sName As String, Optional changes As Dictionary(Of String, String) = Nothing) As String
-        Dim fields = If(changes, New Dictionary(Of String, String))
+    Public Function Click(sName As String) As String
+        Dim fields As New Dictionary(Of String, String)
         If Regex.IsMatch(Html, "<input type=""image"" name=""" & Regex.Escape(sName) & """") Then
             fields(sName & ".x") = "5"
             fields(sName & ".y") = "5"
