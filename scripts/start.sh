@@ -14,8 +14,14 @@ if [ -n "$need" ]; then
 fi
 
 # The database: role and database cas, with the schema and seed of db/ when it is new.
-cluster=$(pg_lsclusters -h | head -n 1 | awk '{print $1, $2}')
-pg_ctlcluster $cluster start 2>/dev/null || true
+for i in $(seq 10); do
+    read -r version cluster status <<<"$(pg_lsclusters -h | awk 'NR == 1 {print $1, $2, $4}')"
+    [[ "$status" == online* ]] && break
+    # A machine started from a snapshot keeps the socket lock of a server that no longer runs, and
+    # PostgreSQL refuses to start while that PID is taken; a server still shutting down needs a moment.
+    rm -f /var/run/postgresql/.s.PGSQL.*.lock
+    pg_ctlcluster "$version" "$cluster" start || sleep 3
+done
 psql_postgres() { su postgres -c "psql -qtAc \"$1\""; }
 [ "$(psql_postgres "SELECT 1 FROM pg_roles WHERE rolname = 'cas'")" = 1 ] || psql_postgres "CREATE ROLE cas LOGIN PASSWORD 'cas'"
 if [ "$(psql_postgres "SELECT 1 FROM pg_database WHERE datname = 'cas'")" != 1 ]; then
@@ -35,11 +41,11 @@ cp node_modules/jquery-ui/themes/cupertino/jquery-ui.css src/jqueryui/css/cupert
 dotnet build -nologo -v q src/App.vbproj
 dotnet build -nologo -v q stubs/SignIn.vbproj
 
-# fastcgi-mono-server4 reads web.config only at start, so it is started anew each time.
-[ -f /tmp/cas-fastcgi.pid ] && kill "$(cat /tmp/cas-fastcgi.pid)" 2>/dev/null && sleep 1
+# fastcgi-mono-server4 reads web.config only at start, so both servers are started anew each time, found by
+# their command lines rather than by pid files, whose PIDs a machine started from a snapshot gives to others.
+pkill -f 'fastcgi-mono-server4.exe /applications=/:.* /socket=tcp:127.0.0.1:9000' && sleep 1
+pkill -f 'nginx -p .* -c scripts/nginx.conf' && sleep 1
 setsid nohup fastcgi-mono-server4 /applications=/:"$root/src" /socket=tcp:127.0.0.1:9000 >/tmp/cas-fastcgi.log 2>&1 &
-echo $! >/tmp/cas-fastcgi.pid
-[ -f /tmp/cas-nginx.pid ] && nginx -p "$root/" -c scripts/nginx.conf -s stop 2>/dev/null && sleep 1
 nginx -p "$root/" -c scripts/nginx.conf
 
 page="http://127.0.0.1:8080/NS/CrossVisitEntry.aspx?Pt_No=P1001&IpNo=IP2026001&AdmitDate=10/12/2026&DoCode=D001"
