@@ -200,6 +200,7 @@ Public Class NS_CrossVisitEntry
         Catch ex As Exception
             Dim _genFun As New GenFunction
             _genFun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name + " , Exception: " + ex.Message + " Exception Path : " + Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFun.RunScript(Me, "ShowError('Warning','Cross Visit Entry Not Saved');", False)
         End Try
 
     End Sub

@@ -96,6 +96,16 @@ Public Class CrossVisitEntryTests
     End Sub
 
     <Fact>
+    Public Sub Save_that_fails_says_the_entry_is_not_saved()
+        Dim oPage = PageClient.SignedIn("/NS/CrossVisitEntry.aspx?Pt_No=P1001&IpNo=IP9999999&AdmitDate=10/12/2026&DoCode=D001")
+
+        Dim sAnswer = oPage.PostBack("btSave", Entry("D003", "Dr. Suresh Kumar", "20/12/2026", "Not saved"))
+
+        Assert.Contains("ShowError('Warning','Cross Visit Entry Not Saved');", sAnswer)
+        Assert.DoesNotContain("Successfully", sAnswer)
+    End Sub
+
+    <Fact>
     Public Sub Edit_of_a_pending_entry_then_Save_changes_it()
         Dim oPage = PageClient.SignedIn()
         Dim oRow = SaveNew(oPage, "To edit " & Guid.NewGuid().ToString("N"))
