@@ -209,7 +209,7 @@ Public Class NS_CrossVisitEntry
         Dim _genFun As New GenFunction
         Dim DoCode As String = Request("DoCode")
 
-        If HidDocCode.Value = DoCode Then
+        If HidDocCode.Value <> "" AndAlso HidDocCode.Value = DoCode Then
             _genFun.RunScript(Me, "ShowError('Warning','Patient is already admitted under this doctor');", False)
             txtDocName.Focus()
             Return False
