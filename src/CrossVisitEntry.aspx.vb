@@ -135,6 +135,7 @@ Public Class NS_CrossVisitEntry
 
             Dim _genFun As New GenFunction
             _genFun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name + " , Exception: " + ex.Message + " Exception Path : " + Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFun.RunScript(Me, "ShowError('Warning','Patient Details Not Loaded');", False)
         End Try
 
     End Sub
