@@ -234,6 +234,7 @@ Public Class NS_CrossVisitEntry
         HidDocCode.Value = String.Empty
         txtremarks.Value = String.Empty
         TxtVisitDate.Value = String.Empty
+        TxtVisit.Value = New InPatientBLL().GetIPCrossVisitCode()
         lblref.InnerText = String.Empty
         lblstatus.InnerText = String.Empty
         HidSaved.Value = 0

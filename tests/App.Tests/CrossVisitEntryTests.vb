@@ -74,6 +74,7 @@ Public Class CrossVisitEntryTests
         Dim oRow = oPage.ListRows().Single(Function(r) r.Reason = sReason)
         Assert.Equal({"Dr. Suresh Kumar", "20/12/2026", "Pending", "Nurse Anitha"}, {oRow.Cells(2), oRow.Cells(4), oRow.Cells(5), oRow.Cells(6)})
         Assert.Contains("value=""" & sCode & """", oPage.Html)
+        Assert.NotEqual(sCode, oPage.InputValue("TxtVisit"))
         Assert.NotEqual(sCode, PageClient.SignedIn().InputValue("TxtVisit"))
     End Sub
 
