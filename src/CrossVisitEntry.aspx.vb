@@ -50,20 +50,13 @@ Public Class NS_CrossVisitEntry
 
         Dim sPatientName As String
         Dim sAge As String = ""
-        Dim sGender As String
-        Dim sDoctorCode As String
         Dim dtPatDetails As New DataTable
         Dim dtInPatInfo As New DataTable
-        Dim sDoctorName As String
-        Dim sBedNumber As String
-        Dim sRoomType As String
-        Dim sNursingStation As String
 
 
         Dim sPatient_No As String = Request("Pt_No")
         Dim sIpNo As String = Request("IpNo")
         Dim sAdmitDate As String = Request("AdmitDate")
-        Dim DoCode As String = Request("DoCode")
 
         Try
 
@@ -73,8 +66,8 @@ Public Class NS_CrossVisitEntry
                 Div_Patient_ID.InnerText = sPatient_No
                 sPatientName = StrConv(dtPatDetails.Rows(0)("PTC_PTNAME").ToString().Replace("..", "."), VbStrConv.ProperCase)
 
-                Div_Admission_Date.InnerText = (sAdmitDate)
-                Div_IP_Number.InnerText = (sIpNo)
+                Div_Admission_Date.InnerText = sAdmitDate
+                Div_IP_Number.InnerText = sIpNo
 
                 sAge = dtPatDetails.Rows(0)("Gender") + "/"
                 If (dtPatDetails.Rows(0)("PTN_YEARAGE") > 0) Then
@@ -94,8 +87,6 @@ Public Class NS_CrossVisitEntry
                 Div_Patient_Name.InnerHtml = sPatientName + "&nbsp;,&nbsp;  <span>" + sAge + "</span>"
 
             End If
-            Dim dtAdmitDate As Date = Nothing
-            Dim isValidDate As Boolean = False
             Dim oGen As New GenFunction
 
 
@@ -105,26 +96,19 @@ Public Class NS_CrossVisitEntry
                 dtInPatInfo = oInpatientBll.GetPatientBedInfoById(sIpNo, "")
 
                 Div_Admission_Date.InnerText = oGen.GetDateString(dtInPatInfo.Rows(0)("Admission_Date"), "dd/MM/yyyy hh:mm:ss tt")
-                sDoctorName = dtInPatInfo.Rows(0)("Doctor_Name")
-                Div_Doctor_Name.InnerText = sDoctorName
-                sNursingStation = dtInPatInfo.Rows(0)("Nursing_Station")
-                Div_Nursing_Station.InnerText = sNursingStation
+                Div_Doctor_Name.InnerText = dtInPatInfo.Rows(0)("Doctor_Name")
+                Div_Nursing_Station.InnerText = dtInPatInfo.Rows(0)("Nursing_Station")
 
-                sBedNumber = dtInPatInfo.Rows(0)("Bed_Number")
-                Div_Bed_Number.InnerText = sBedNumber
-                sRoomType = dtInPatInfo.Rows(0)("Room_Type")
-                Div_Room_Type.InnerText = sRoomType
+                Div_Bed_Number.InnerText = dtInPatInfo.Rows(0)("Bed_Number")
+                Div_Room_Type.InnerText = dtInPatInfo.Rows(0)("Room_Type")
 
                 If Not IsDBNull(dtInPatInfo.Rows(0)("RMC_DESC")) Then
-                    Dim sRoom As String = dtInPatInfo.Rows(0)("RMC_DESC")
-                    Div_Room.InnerText = sRoom
+                    Div_Room.InnerText = dtInPatInfo.Rows(0)("RMC_DESC")
                 Else
                     Div_Room.InnerText = ""
                 End If
 
-                Dim sVisitcode As String = oInpatientBll.GetIPCrossVisitCode()
-
-                TxtVisit.Value = sVisitcode
+                TxtVisit.Value = oInpatientBll.GetIPCrossVisitCode()
 
                 HidSaved.Value = 0
                 HidEdited.Value = 0
