@@ -381,7 +381,7 @@ Public Class NS_CrossVisitEntry
 
             Case "DeleteRow"
 
-                Dim sDoctor_Code As String = DirectCast(e.Item.FindControl("hidReqNo"), HtmlInputHidden).Value
+                Dim sRequestNo As String = DirectCast(e.Item.FindControl("hidReqNo"), HtmlInputHidden).Value
                 Dim sDoCode As String = DirectCast(e.Item.FindControl("hdnDoctorCode"), HtmlInputHidden).Value
                 Dim sDocName As String = DirectCast(e.Item.FindControl("hidDocName"), HtmlInputHidden).Value
                 Dim sVisitCode As String = DirectCast(e.Item.FindControl("hdnVisitCode"), HtmlInputHidden).Value
@@ -393,7 +393,7 @@ Public Class NS_CrossVisitEntry
 
                 Dim _Dic = New Dictionary(Of String, String)
 
-                _Dic.Add("RequestNo", sDoctor_Code)
+                _Dic.Add("RequestNo", sRequestNo)
                 _Dic.Add("DocCode", sDoCode)
                 _Dic.Add("DocName", sDocName)
                 _Dic.Add("VisitCode", sVisitCode)
