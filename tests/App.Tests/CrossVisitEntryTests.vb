@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Net
 Imports System.Net.Http
 
-''' <summary>The page's jobs, driven over HTTP against the site that scripts/start.sh serves.</summary>
+''' <summary>The page's uses, driven over HTTP against the site that scripts/start.sh serves.</summary>
 Public Class CrossVisitEntryTests
 
     Private Shared Function Entry(sDocCode As String, sDocName As String, sDate As String, sReason As String) As Dictionary(Of String, String)
